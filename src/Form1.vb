@@ -50,7 +50,7 @@ Public Class Form1
         StatusLabel.Text = "Device detected"
         ' The buffer takes the device's report length; the tick writes index 1, so it needs at
         ' least two bytes.
-        Array.Resize(outputBuffer, CInt(e.NUMBER_INPUT_DATA_INDICES))
+        Array.Resize(outputBuffer, e.NUMBER_INPUT_DATA_INDICES)
         tmrContinuousDataCollect.Enabled = True
         tmrContinuousDataCollect.Start()
     End Sub
